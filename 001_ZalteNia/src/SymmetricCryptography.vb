@@ -200,7 +200,6 @@ Public Class SymmetricCryptography
             Return strReturn
         Catch ex As System.Exception
             If Err.Number = 53 Then
-                Kill(My.Computer.FileSystem.CurrentDirectory & "\" & guid.ToString & ".txt")
                 Return "Please check to make sure the path and filenameare correct and if the file exists."
             End If
             fsInput.Close()
@@ -237,7 +236,6 @@ Public Class SymmetricCryptography
             Return (text1)
         Catch ex As System.Exception
             If Err.Number = 53 Then
-                Kill(My.Computer.FileSystem.CurrentDirectory & "\" & guid.ToString & ".txt")
                 Return Nothing
             End If
             fsInput.Close()

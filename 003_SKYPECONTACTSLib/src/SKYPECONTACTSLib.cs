@@ -29,7 +29,7 @@ namespace SKYPECONTACTSLib
     /// terminated.
     /// </summary>
     [ComImport, Guid("112BCA11-1A77-4FFC-9370-05003C373D4A"), TypeLibType((short)34), ClassInterface((short)0), ComSourceInterfaces("SKYPECONTACTSLib._DSkypeContactListEvents\0\0")]
-    public class SkypeContactListClass : _DSkypeContactList, SkypeContactList, _DSkypeContactListEvents_Event
+    public partial class SkypeContactListClass : _DSkypeContactList, SkypeContactList, _DSkypeContactListEvents_Event
     {
         /// <summary>
         /// These members have no body; the runtime forwards each call to the COM object. For a
@@ -141,7 +141,7 @@ namespace SKYPECONTACTSLib
     /// events come from _DSkypeContactComboEvents.
     /// </summary>
     [ComImport, Guid("A048B4B6-A863-40F9-9EF6-4258CF4D9E7D"), TypeLibType((short)34), ClassInterface((short)0), ComSourceInterfaces("SKYPECONTACTSLib._DSkypeContactComboEvents\0\0")]
-    public class SkypeContactComboClass : _DSkypeContactCombo, SkypeContactCombo, _DSkypeContactComboEvents_Event
+    public partial class SkypeContactComboClass : _DSkypeContactCombo, SkypeContactCombo, _DSkypeContactComboEvents_Event
     {
         [DispId(100)]
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
