@@ -91,7 +91,7 @@ Public Class SymmetricCryptography
 
     Public Shared Function EncryptStringToFile(ByVal strToEncrypt As String, ByVal strOutputFile As String, ByVal bytKey As Byte(), ByVal bytIV As Byte()) As String
         Try
-            Dim bytBuffer() As Byte = stringToByteArray(strToEncrypt)
+            Dim bytBuffer() As Byte = Encoding.UTF8.GetBytes(strToEncrypt)
             msInput = New MemoryStream(bytBuffer)
             fsOutput = New FileStream(strOutputFile, FileMode.OpenOrCreate, FileAccess.Write)
             fsOutput.SetLength(0)

@@ -25,8 +25,8 @@ Public Class SymmetricCryptographyTests
         Dim file As String = TempFile()
         Dim key As Byte() = ZalteNia.SymmetricCryptography.CreateKey("pa55word")
         Dim iv As Byte() = ZalteNia.SymmetricCryptography.CreateIV("pa55word")
-        Assert.Equal("OK", ZalteNia.SymmetricCryptography.EncryptStringToFile("A text longer than one block of sixteen bytes", file, key, iv))
-        Assert.Equal("A text longer than one block of sixteen bytes", rijndael.DecryptFile(file, "pa55word"))
+        Assert.Equal("OK", ZalteNia.SymmetricCryptography.EncryptStringToFile("Longer than one block: perché costa 5 €", file, key, iv))
+        Assert.Equal("Longer than one block: perché costa 5 €", rijndael.DecryptFile(file, "pa55word"))
     End Sub
 
     <Fact>
