@@ -115,8 +115,8 @@ Public Class SymmetricCryptography
             If Err.Number = 53 Then
                 Return "Please check to make sure the path and filenameare correct and if the file exists."
             End If
-            msInput.Close()
-            fsOutput.Close()
+            msInput?.Close()
+            fsOutput?.Close()
             Return ex.ToString
 
         End Try
@@ -148,8 +148,8 @@ Public Class SymmetricCryptography
             If Err.Number = 53 Then
                 Return "Please check to make sure the path and filenameare correct and if the file exists."
             End If
-            msInput.Close()
-            fsOutput.Close()
+            msInput?.Close()
+            fsOutput?.Close()
             Return ex.ToString
 
         End Try
@@ -177,13 +177,12 @@ Public Class SymmetricCryptography
         Dim guid As System.Guid = System.Guid.NewGuid()
         Try
             fsInput = New FileStream(strInputFile, FileMode.Open, FileAccess.Read)
-            fsOutput = New FileStream(My.Computer.FileSystem.CurrentDirectory & "\" & guid.ToString & ".txt", FileMode.OpenOrCreate, FileAccess.Write)
-            fsOutput.SetLength(0)
+            msOutput = New MemoryStream()
             Dim bytBuffer(4096) As Byte
             Dim lngLimit As Long = 0
             Dim lngTotal As Long = fsInput.Length
             Dim Rijndael As RijndaelManaged = New RijndaelManaged()
-            Dim objStream As CryptoStream = New CryptoStream(fsOutput, Rijndael.CreateDecryptor(bytKey, bytIV), _
+            Dim objStream As CryptoStream = New CryptoStream(msOutput, Rijndael.CreateDecryptor(bytKey, bytIV), _
                 CryptoStreamMode.Write)
             Dim intRead As Integer
             While (lngLimit < lngTotal)
@@ -193,18 +192,16 @@ Public Class SymmetricCryptography
             End While
             objStream.Close()
             fsInput.Close()
-            fsOutput.Close()
-            Dim text As String = System.IO.File.ReadAllText(My.Computer.FileSystem.CurrentDirectory & "\" & guid.ToString & ".txt")
-            Kill(My.Computer.FileSystem.CurrentDirectory & "\" & guid.ToString & ".txt")
+            msOutput.Close()
+            Dim text As String = New StreamReader(New MemoryStream(msOutput.ToArray())).ReadToEnd()
             strReturn = text
             Return strReturn
         Catch ex As System.Exception
             If Err.Number = 53 Then
                 Return "Please check to make sure the path and filenameare correct and if the file exists."
             End If
-            fsInput.Close()
-            fsOutput.Close()
-            Kill(My.Computer.FileSystem.CurrentDirectory & "\" & guid.ToString & ".txt")
+            fsInput?.Close()
+            msOutput?.Close()
             Return "Please check to make sure that you entered the correct password."
         End Try
     End Function
@@ -214,13 +211,12 @@ Public Class SymmetricCryptography
         Dim guid As System.Guid = System.Guid.NewGuid()
         Try
             fsInput = New FileStream(strInputFile, FileMode.Open, FileAccess.Read)
-            fsOutput = New FileStream(My.Computer.FileSystem.CurrentDirectory & "\" & guid.ToString & ".txt", FileMode.OpenOrCreate, FileAccess.Write)
-            fsOutput.SetLength(0)
+            msOutput = New MemoryStream()
             Dim bytBuffer(4096) As Byte
             Dim lngLimit As Long = 0
             Dim lngTotal As Long = fsInput.Length
             Dim Rijndael As RijndaelManaged = New RijndaelManaged()
-            Dim objStream As CryptoStream = New CryptoStream(fsOutput, Rijndael.CreateDecryptor(bytKey, bytIV), _
+            Dim objStream As CryptoStream = New CryptoStream(msOutput, Rijndael.CreateDecryptor(bytKey, bytIV), _
                 CryptoStreamMode.Write)
             Dim intRead As Integer
             While (lngLimit < lngTotal)
@@ -230,17 +226,15 @@ Public Class SymmetricCryptography
             End While
             objStream.Close()
             fsInput.Close()
-            fsOutput.Close()
-            Dim text1 As Byte() = System.IO.File.ReadAllBytes(My.Computer.FileSystem.CurrentDirectory & "\" & guid.ToString & ".txt")
-            Kill(My.Computer.FileSystem.CurrentDirectory & "\" & guid.ToString & ".txt")
+            msOutput.Close()
+            Dim text1 As Byte() = msOutput.ToArray()
             Return (text1)
         Catch ex As System.Exception
             If Err.Number = 53 Then
                 Return Nothing
             End If
-            fsInput.Close()
-            fsOutput.Close()
-            Kill(My.Computer.FileSystem.CurrentDirectory & "\" & guid.ToString & ".txt")
+            fsInput?.Close()
+            msOutput?.Close()
             Return Nothing
         End Try
     End Function

@@ -355,8 +355,8 @@ namespace SKYPECONTACTSLib
 		}
 
 		/// <summary>
-		/// Runs the finalizer's cleanup now, then suppresses finalization so that cleanup does not
-		/// run a second time.
+		/// Runs the teardown in Finalize now, unadvising every sink still held and releasing the
+		/// connection point, then suppresses finalization of the provider.
 		/// </summary>
 		public void Dispose()
 		{
