@@ -174,7 +174,6 @@ Public Class SymmetricCryptography
 
     Public Shared Function DecryptFileToString(ByVal strInputFile As String, ByVal bytKey As Byte(), ByVal bytIV As Byte()) As String
         Dim strReturn As String
-        Dim guid As System.Guid = System.Guid.NewGuid()
         Try
             fsInput = New FileStream(strInputFile, FileMode.Open, FileAccess.Read)
             msOutput = New MemoryStream()
@@ -208,7 +207,6 @@ Public Class SymmetricCryptography
 
 
     Public Shared Function DecryptFileToBytes(ByVal strInputFile As String, ByVal bytKey As Byte(), ByVal bytIV As Byte()) As Byte()
-        Dim guid As System.Guid = System.Guid.NewGuid()
         Try
             fsInput = New FileStream(strInputFile, FileMode.Open, FileAccess.Read)
             msOutput = New MemoryStream()
