@@ -22,13 +22,13 @@ namespace SKYPECONTACTSLib
     [ComVisible(false)]
     public delegate void _DSkypeContactComboEvents_LoadingFinishedEventHandler();
     /// <summary>
-    /// Creating an instance creates the COM object registered under this CLSID. TypeLibType 34
-    /// marks the coclass as creatable and as a control. ClassInterface 0 means no class interface
-    /// is generated, so callers reach the object through the interfaces listed. The
+    /// Creating an instance creates the COM object registered under this CLSID. TypeLibType
+    /// marks the coclass as creatable and as a control. ClassInterfaceType.None means no class
+    /// interface is generated, so callers reach the object through the interfaces listed. The
     /// ComSourceInterfaces string names the event interface, null-separated and double-null
     /// terminated.
     /// </summary>
-    [ComImport, Guid("112BCA11-1A77-4FFC-9370-05003C373D4A"), TypeLibType((short)34), ClassInterface((short)0), ComSourceInterfaces("SKYPECONTACTSLib._DSkypeContactListEvents\0\0")]
+    [ComImport, Guid("112BCA11-1A77-4FFC-9370-05003C373D4A"), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FControl), ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("SKYPECONTACTSLib._DSkypeContactListEvents\0\0")]
     public partial class SkypeContactListClass : _DSkypeContactList, SkypeContactList, _DSkypeContactListEvents_Event
     {
         /// <summary>
@@ -72,10 +72,9 @@ namespace SKYPECONTACTSLib
         public virtual extern void AboutBox();
     }
     /// <summary>
-    /// Dispatch-only interface: InterfaceType 2 is InterfaceIsIDispatch, and TypeLibType 4112 is
-    /// FHidden with FDispatchable. Calls are bound by DispId.
+    /// Dispatch-only interface, hidden in type libraries. Calls are bound by DispId.
     /// </summary>
-    [ComImport, Guid("3E9D34D1-D747-4A1C-9FEE-E2C989369482"), TypeLibType((short)4112), InterfaceType((short)2)]
+    [ComImport, Guid("3E9D34D1-D747-4A1C-9FEE-E2C989369482"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface _DSkypeContactCombo
     {
         [DispId(100)]
@@ -113,7 +112,7 @@ namespace SKYPECONTACTSLib
     /// Events raised by the combo control. Each method's DispId identifies the event the control
     /// fires, and the handler delegates above take the same parameters.
     /// </summary>
-    [ComImport, Guid("1DE940D4-55E0-43E1-818E-31B088EB3548"), TypeLibType((short)4096), InterfaceType((short)2)]
+    [ComImport, Guid("1DE940D4-55E0-43E1-818E-31B088EB3548"), TypeLibType(TypeLibTypeFlags.FDispatchable), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface _DSkypeContactComboEvents
     {
         [DispId(1)]
@@ -140,7 +139,7 @@ namespace SKYPECONTACTSLib
     /// Combo counterpart of SkypeContactListClass, with the same creation and dispatch rules; its
     /// events come from _DSkypeContactComboEvents.
     /// </summary>
-    [ComImport, Guid("A048B4B6-A863-40F9-9EF6-4258CF4D9E7D"), TypeLibType((short)34), ClassInterface((short)0), ComSourceInterfaces("SKYPECONTACTSLib._DSkypeContactComboEvents\0\0")]
+    [ComImport, Guid("A048B4B6-A863-40F9-9EF6-4258CF4D9E7D"), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FControl), ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("SKYPECONTACTSLib._DSkypeContactComboEvents\0\0")]
     public partial class SkypeContactComboClass : _DSkypeContactCombo, SkypeContactCombo, _DSkypeContactComboEvents_Event
     {
         [DispId(100)]
@@ -191,9 +190,9 @@ namespace SKYPECONTACTSLib
             System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
             // Interface ID passed to FindConnectionPoint; the container returns the connection
             // point for that interface only.
-            Guid guid = new Guid(new byte[] { 0x37, 0x76, 0x4B, 0xA7, 0xB1, 0x0F, 0x21, 0x4E, 0x8D, 0x41, 0x9A, 0x04, 0x18, 0xD9, 0xC7, 0x75 });
+            Guid guid = typeof(_DSkypeContactListEvents).GUID;
             this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) connectionPoint;
+            this.m_ConnectionPoint = connectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         

@@ -22,27 +22,9 @@ namespace SKYPECONTACTSLib
 		private void Init()
 		{
 			IConnectionPoint connectionPoint = null;
-			Guid guid = new Guid(new byte[16]
-			{
-				212,
-				64,
-				233,
-				29,
-				224,
-				85,
-				225,
-				67,
-				129,
-				142,
-				49,
-				176,
-				136,
-				235,
-				53,
-				72
-			});
+			Guid guid = typeof(_DSkypeContactComboEvents).GUID;
 			m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
-			m_ConnectionPoint = (IConnectionPoint)connectionPoint;
+			m_ConnectionPoint = connectionPoint;
 			// A fresh list goes with each newly acquired connection point.
 			m_aEventSinkHelpers = new ArrayList();
 		}
