@@ -211,14 +211,14 @@ namespace SKYPECONTACTSLib
                     this.Init();
                 }
                 _DSkypeContactListEvents_SinkHelper helper = new _DSkypeContactListEvents_SinkHelper();
-                int num = 0;
+                int cookie = 0;
                 // Each add advises a new sink of its own. A handler added twice therefore gets two
                 // sinks and two cookies and is called twice per event, and each remove call takes
                 // away only one of them.
-                this.m_ConnectionPoint.Advise(helper, out num);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 // Unadvise accepts only the cookie returned by Advise, so the cookie is stored on
                 // the helper it belongs to.
-                helper.m_dwCookie = num;
+                helper.m_dwCookie = cookie;
                 helper.m_SelectionChangeDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -284,9 +284,9 @@ namespace SKYPECONTACTSLib
                     this.Init();
                 }
                 _DSkypeContactListEvents_SinkHelper helper = new _DSkypeContactListEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
                 helper.m_OnlineStatusChangeDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -338,9 +338,9 @@ namespace SKYPECONTACTSLib
                     this.Init();
                 }
                 _DSkypeContactListEvents_SinkHelper helper = new _DSkypeContactListEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
                 helper.m_CallStatusChangeDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -392,9 +392,9 @@ namespace SKYPECONTACTSLib
                     this.Init();
                 }
                 _DSkypeContactListEvents_SinkHelper helper = new _DSkypeContactListEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
                 helper.m_ConnectionStatusDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -446,9 +446,9 @@ namespace SKYPECONTACTSLib
                     this.Init();
                 }
                 _DSkypeContactListEvents_SinkHelper helper = new _DSkypeContactListEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
                 helper.m_CustomEventDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -500,9 +500,9 @@ namespace SKYPECONTACTSLib
                     this.Init();
                 }
                 _DSkypeContactListEvents_SinkHelper helper = new _DSkypeContactListEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
                 helper.m_LoadingFinishedDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -554,9 +554,9 @@ namespace SKYPECONTACTSLib
                     this.Init();
                 }
                 _DSkypeContactListEvents_SinkHelper helper = new _DSkypeContactListEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
                 helper.m_DoubleClickDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -608,9 +608,9 @@ namespace SKYPECONTACTSLib
                     this.Init();
                 }
                 _DSkypeContactListEvents_SinkHelper helper = new _DSkypeContactListEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
                 helper.m_ReturnClickDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -662,9 +662,9 @@ namespace SKYPECONTACTSLib
                     this.Init();
                 }
                 _DSkypeContactListEvents_SinkHelper helper = new _DSkypeContactListEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
                 helper.m_EscClickDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }

@@ -27,35 +27,35 @@ namespace SKYPECONTACTSLib
 		/// </summary>
 		public int m_dwCookie;
 
-		public void SelectionChange(SKYPE4COMLib.User a)
+		public void SelectionChange(SKYPE4COMLib.User User)
 		{
 			if (m_SelectionChangeDelegate != null)
 			{
-				m_SelectionChangeDelegate(a);
+				m_SelectionChangeDelegate(User);
 			}
 		}
 
-		public void OnlineStatusChange(SKYPE4COMLib.User a, SKYPE4COMLib.TOnlineStatus b)
+		public void OnlineStatusChange(SKYPE4COMLib.User User, SKYPE4COMLib.TOnlineStatus Status)
 		{
 			if (m_OnlineStatusChangeDelegate != null)
 			{
-				m_OnlineStatusChangeDelegate(a, b);
+				m_OnlineStatusChangeDelegate(User, Status);
 			}
 		}
 
-		public void CallStatusChange(SKYPE4COMLib.Call a, SKYPE4COMLib.TCallStatus b)
+		public void CallStatusChange(SKYPE4COMLib.Call Call, SKYPE4COMLib.TCallStatus Status)
 		{
 			if (m_CallStatusChangeDelegate != null)
 			{
-				m_CallStatusChangeDelegate(a, b);
+				m_CallStatusChangeDelegate(Call, Status);
 			}
 		}
 
-		public void ConnectionStatus(int a)
+		public void ConnectionStatus(int isConnected)
 		{
 			if (m_ConnectionStatusDelegate != null)
 			{
-				m_ConnectionStatusDelegate(a);
+				m_ConnectionStatusDelegate(isConnected);
 			}
 		}
 

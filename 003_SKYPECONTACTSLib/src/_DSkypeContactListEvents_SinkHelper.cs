@@ -38,35 +38,35 @@ namespace SKYPECONTACTSLib
 		/// The list reports its selection as a UserCollection, whereas the combo passes a single
 		/// User.
 		/// </summary>
-		public void SelectionChange(SKYPE4COMLib.UserCollection a)
+		public void SelectionChange(SKYPE4COMLib.UserCollection Users)
 		{
 			if (m_SelectionChangeDelegate != null)
 			{
-				m_SelectionChangeDelegate(a);
+				m_SelectionChangeDelegate(Users);
 			}
 		}
 
-		public void OnlineStatusChange(SKYPE4COMLib.User a, SKYPE4COMLib.TOnlineStatus b)
+		public void OnlineStatusChange(SKYPE4COMLib.User User, SKYPE4COMLib.TOnlineStatus Status)
 		{
 			if (m_OnlineStatusChangeDelegate != null)
 			{
-				m_OnlineStatusChangeDelegate(a, b);
+				m_OnlineStatusChangeDelegate(User, Status);
 			}
 		}
 
-		public void CallStatusChange(SKYPE4COMLib.Call a, SKYPE4COMLib.TCallStatus b)
+		public void CallStatusChange(SKYPE4COMLib.Call Call, SKYPE4COMLib.TCallStatus Status)
 		{
 			if (m_CallStatusChangeDelegate != null)
 			{
-				m_CallStatusChangeDelegate(a, b);
+				m_CallStatusChangeDelegate(Call, Status);
 			}
 		}
 
-		public void ConnectionStatus(int a)
+		public void ConnectionStatus(int isConnected)
 		{
 			if (m_ConnectionStatusDelegate != null)
 			{
-				m_ConnectionStatusDelegate(a);
+				m_ConnectionStatusDelegate(isConnected);
 			}
 		}
 
@@ -74,11 +74,11 @@ namespace SKYPECONTACTSLib
 		/// The string and the UserCollection are passed to the handler unchanged. This sink does
 		/// not interpret either one.
 		/// </summary>
-		public void CustomEvent(string a, SKYPE4COMLib.UserCollection b)
+		public void CustomEvent(string Id, SKYPE4COMLib.UserCollection Users)
 		{
 			if (m_CustomEventDelegate != null)
 			{
-				m_CustomEventDelegate(a, b);
+				m_CustomEventDelegate(Id, Users);
 			}
 		}
 
@@ -90,19 +90,19 @@ namespace SKYPECONTACTSLib
 			}
 		}
 
-		public void DoubleClick(SKYPE4COMLib.User a)
+		public void DoubleClick(SKYPE4COMLib.User User)
 		{
 			if (m_DoubleClickDelegate != null)
 			{
-				m_DoubleClickDelegate(a);
+				m_DoubleClickDelegate(User);
 			}
 		}
 
-		public void ReturnClick(SKYPE4COMLib.User a)
+		public void ReturnClick(SKYPE4COMLib.User User)
 		{
 			if (m_ReturnClickDelegate != null)
 			{
-				m_ReturnClickDelegate(a);
+				m_ReturnClickDelegate(User);
 			}
 		}
 
