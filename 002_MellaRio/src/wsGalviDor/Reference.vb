@@ -414,4 +414,80 @@ Namespace wsGalviDor
             End Get
         End Property
     End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.1433"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class RestituisceUltimaVersioneSoftwarePubblicataClickOnceCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+        
+        Private results() As Object
+        
+        ''' <summary>
+        ''' Friend, so only code in this assembly creates these arguments.
+        ''' </summary>
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+        
+        Public ReadOnly Property Result() As String
+            Get
+                ' Reading Result rethrows the call's error wrapped in a TargetInvocationException,
+                ' or throws InvalidOperationException if the call was cancelled, so check Error
+                ' and Cancelled first.
+                Me.RaiseExceptionIfNecessary
+                ' Only the first returned value is read; a Nothing value comes back as Nothing.
+                Return CType(Me.results(0),String)
+            End Get
+        End Property
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.1433"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class GestioneBannerCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+        
+        Private results() As Object
+        
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+        
+        Public ReadOnly Property Result() As String
+            Get
+                ' Like the other Result, this throws on error or cancellation before reading
+                ' results.
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0),String)
+            End Get
+        End Property
+    End Class
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.1433")>  _
+    Public Delegate Sub GestioneBannerCompletedEventHandler(ByVal sender As Object, ByVal e As GestioneBannerCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.1433")>  _
+    Public Delegate Sub RestituisceNumeroSoftwarePerNomeSoftwareEPerStatoCompletedEventHandler(ByVal sender As Object, ByVal e As RestituisceNumeroSoftwarePerNomeSoftwareEPerStatoCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.1433")>  _
+    Public Delegate Sub RestituisceSeBannerAbilitatoInLicenzaPrimariaCompletedEventHandler(ByVal sender As Object, ByVal e As RestituisceSeBannerAbilitatoInLicenzaPrimariaCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.1433")>  _
+    Public Delegate Sub RestituisceUltimaVersioneSoftwarePubblicataClickOnceCompletedEventHandler(ByVal sender As Object, ByVal e As RestituisceUltimaVersioneSoftwarePubblicataClickOnceCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.1433")>  _
+    Public Delegate Sub TestConnessioneCompletedEventHandler(ByVal sender As Object, ByVal e As TestConnessioneCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.1433")>  _
+    Public Delegate Sub TrasmettiDatiCompletedEventHandler(ByVal sender As Object, ByVal e As TrasmettiDatiCompletedEventArgs)
+    
 End Namespace
