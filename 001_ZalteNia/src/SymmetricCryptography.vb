@@ -99,7 +99,7 @@ Public Class SymmetricCryptography
             Dim intRead As Integer
             Dim lngLimit As Long = 0
             Dim lngTotal As Long = msInput.Length
-            Dim Rijndael As System.Security.Cryptography.RijndaelManaged = New RijndaelManaged()
+            Dim Rijndael As RijndaelManaged = New RijndaelManaged()
             Dim objStream As CryptoStream = New CryptoStream(fsOutput, Rijndael.CreateEncryptor(bytKey, bytIV), _
                 CryptoStreamMode.Write)
             While (lngLimit < lngTotal)
@@ -124,15 +124,14 @@ Public Class SymmetricCryptography
 
     Public Shared Function EncryptBytesToFile(ByVal bytToEncrypt As Byte(), ByVal strOutputFile As String, ByVal bytKey As Byte(), ByVal bytIV As Byte()) As String
         Try
-            Dim bytBuffer() As Byte = bytToEncrypt
-            msInput = New MemoryStream(bytBuffer)
+            msInput = New MemoryStream(bytToEncrypt)
             fsOutput = New FileStream(strOutputFile, FileMode.OpenOrCreate, FileAccess.Write)
             fsOutput.SetLength(0)
             Dim bytBuffer2(4096) As Byte
             Dim intRead As Integer
             Dim lngLimit As Long = 0
             Dim lngTotal As Long = msInput.Length
-            Dim Rijndael As System.Security.Cryptography.RijndaelManaged = New RijndaelManaged()
+            Dim Rijndael As RijndaelManaged = New RijndaelManaged()
             Dim objStream As CryptoStream = New CryptoStream(fsOutput, Rijndael.CreateEncryptor(bytKey, bytIV), _
                 CryptoStreamMode.Write)
             While (lngLimit < lngTotal)
@@ -161,19 +160,17 @@ Public Class SymmetricCryptography
     ''' <param name="str">Converts a string to a byte array.</param>
     ''' <returns>The string as a byte array</returns>
     Public Shared Function stringToByteArray(ByVal str As String) As Byte()
-            Dim tempStr As String = str
-            Dim tempBytes(tempStr.Length - 1) As Byte
+            Dim tempBytes(str.Length - 1) As Byte
 
             Dim myIterator As Integer
-            For myIterator = 0 To tempStr.Length - 1
-                tempBytes(myIterator) = Convert.ToByte(tempStr(myIterator))
+            For myIterator = 0 To str.Length - 1
+                tempBytes(myIterator) = Convert.ToByte(str(myIterator))
             Next
 
             Return tempBytes
     End Function
 
     Public Shared Function DecryptFileToString(ByVal strInputFile As String, ByVal bytKey As Byte(), ByVal bytIV As Byte()) As String
-        Dim strReturn As String
         Try
             fsInput = New FileStream(strInputFile, FileMode.Open, FileAccess.Read)
             msOutput = New MemoryStream()
@@ -192,9 +189,7 @@ Public Class SymmetricCryptography
             objStream.Close()
             fsInput.Close()
             msOutput.Close()
-            Dim text As String = New StreamReader(New MemoryStream(msOutput.ToArray())).ReadToEnd()
-            strReturn = text
-            Return strReturn
+            Return New StreamReader(New MemoryStream(msOutput.ToArray())).ReadToEnd()
         Catch ex As System.Exception
             If Err.Number = 53 Then
                 Return "Please check to make sure the path and filenameare correct and if the file exists."
@@ -225,8 +220,7 @@ Public Class SymmetricCryptography
             objStream.Close()
             fsInput.Close()
             msOutput.Close()
-            Dim text1 As Byte() = msOutput.ToArray()
-            Return (text1)
+            Return msOutput.ToArray()
         Catch ex As System.Exception
             If Err.Number = 53 Then
                 Return Nothing
